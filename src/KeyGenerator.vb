@@ -1,5 +1,5 @@
 Module KeyGenerator
-    Public Function KeyGen(ByVal username As String, ByVal var1, ByVal var2, ByVal var3, ByVal var4) As String
+    Public Function KeyGen(ByVal username As String, ByVal var1 As Object, ByVal var2 As Object, ByVal var3 As Object, ByVal var4 As Object) As String
 
         Dim nameLength, sN1, sN2, sN3, sN4, letter1, letter2, letter3, letter4
 
