@@ -30,6 +30,8 @@ Public Class CustomTip
     ''' Modifys Normal tooltip to a balloon type with Borders
     ''' </summary>
     Public Sub CustomBalloon(ByVal tip As ToolTip, Optional ByVal style As Integer = 0)
+        ' Where the native tooltip window or user32 is missing (Mono), the plain tooltip stays.
+        On Error Resume Next
         ' Custom Tooltip Controls did not work Because of 'No-Visible' Tooltip problems
         ' Also Custom tips could not be positioned in the correct places
         ' Uses Native Win32 calls and Reflection to modify Standard tooltip's
