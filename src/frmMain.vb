@@ -233,6 +233,10 @@ Public Class frmMain
     ''' Closing and Disposed both save and both rewrite the same list.
     ''' </summary>
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Mono's Application.Exit raises Closing again while it is exiting, so only the first runs.
+        Static Exiting As Boolean
+        If Exiting Then Exit Sub
+        Exiting = True
         Save_Settings()
         Application.Exit()
     End Sub
@@ -278,7 +282,7 @@ Public Class frmMain
         Save_Settings()
         Application.Exit()
     End Sub
-    Private Sub listTask_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub listTask_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listTask.DoubleClick
         Dim addtask As String = ""
         addtask = InputBox("Enter Task", "Enter Task Information")
         If addtask = "" Then

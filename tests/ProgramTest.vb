@@ -67,6 +67,8 @@ Public MustInherit Class ProgramTest
     ''' <summary>Does what the user does, answers the dialogs it opens with the replies in turn (OK once none is left) and returns their texts.</summary>
     Protected Function Dialogs(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As String()
         Shown.Clear()
+        ' A save dialog comes back as the same form, so each action starts with none answered.
+        Answered.Clear()
         For Each reply In answers
             Replies.Enqueue(reply)
         Next
@@ -135,6 +137,19 @@ Public MustInherit Class ProgramTest
     ''' <summary>Raises a control's event as the user's mouse or keyboard would, through its protected On method.</summary>
     Protected Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal e As EventArgs)
         target.GetType().GetMethod("On" & name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>Continue, as soon as the trial window allows it.</summary>
+    Protected Shared Function ContinueToMain() As frmMain
+        Dim cont = Part(Of Button)(Strt.ofrmRegister, "cmdContinue")
+        WaitFor(Function() cont.Enabled)
+        cont.PerformClick()
+        Return Strt.ofrmMain
+    End Function
+
+    ''' <summary>A click on the main window's toolbar button of this name.</summary>
+    Protected Shared Sub Toolbar(ByVal button As String)
+        Raise(Part(Of Control)(Strt.ofrmMain, button), "Click", EventArgs.Empty)
     End Sub
 
     Protected Shared Sub WaitFor(ByVal done As Func(Of Boolean))
