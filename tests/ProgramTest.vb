@@ -34,10 +34,12 @@ Public MustInherit Class ProgramTest
                 Dim answer As New System.Windows.Forms.Timer With {.Interval = 50}
                 AddHandler answer.Tick, AddressOf AnswerDialog
                 answer.Start()
+                ' Idle comes in the loops of the trial window's own dialogs too: the steps wait for its load.
+                Dim loaded = False
+                AddHandler Strt.ofrmRegister.Load, Sub() loaded = True
                 Dim go As EventHandler = Nothing
                 go = Sub()
-                         ' Idle comes in a dialog's loop too; the steps wait for the program's own.
-                         If Application.OpenForms.Cast(Of Form)().Any(Function(open) open.Modal) Then Return
+                         If Not loaded OrElse Strt.ofrmRegister.IsDisposed Then Return
                          RemoveHandler Application.Idle, go
                          Try
                              If steps IsNot Nothing Then steps()
