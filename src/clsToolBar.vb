@@ -219,6 +219,8 @@ Public Class clsToolBar
     End Sub
 
     Private Sub ShowToolBarUnlocked()
+        ' The grip's centre follows the cursor down the form, below the form's caption.
+        Me.Top = Cursor.Position.Y - Me.ParentForm.Top - CONTROLBOX_HEIGHT - (TOOLBAR_HEIGHT / 2)
     End Sub
 
     Private Sub picSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSizer.MouseDown
