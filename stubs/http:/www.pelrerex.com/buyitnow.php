@@ -1,0 +1,1 @@
+../www.shop-vendor.example/buyitnow.php
