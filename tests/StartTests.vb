@@ -46,27 +46,17 @@ Public Class StartTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub ValidateKeyWithAnEmptyFieldAsksAgainFromTheTrialWindow()
+    <Theory>
+    <InlineData("", "Check to ensure you entered a user and password and try again")>
+    <InlineData("00000-00000-00000-00000", "Invalid Key Entered")>
+    Public Sub ValidateKeyRefusesAnEmptyOrWrongKeyAndReturnsToTheTrialWindow(ByVal key As String, ByVal message As String)
         Run(Sub()
                 Part(Of Button)(Strt.ofrmRegister, "cmdEnterKey").PerformClick()
                 Assert.True(Strt.ofrmKey.Visible)
                 Assert.False(Strt.ofrmRegister.Visible)
                 Part(Of TextBox)(Strt.ofrmKey, "txtUser").Text = "Jane"
-                Assert.Equal({"Check to ensure you entered a user and password and try again"},
-                             Dialogs(AddressOf Part(Of Button)(Strt.ofrmKey, "Button1").PerformClick))
-                Assert.True(Strt.ofrmRegister.Visible)
-                Assert.False(Strt.ofrmKey.Visible)
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub AWrongKeyIsRefusedAndNothingIsSaved()
-        Run(Sub()
-                Part(Of Button)(Strt.ofrmRegister, "cmdEnterKey").PerformClick()
-                Part(Of TextBox)(Strt.ofrmKey, "txtUser").Text = "Jane"
-                Part(Of TextBox)(Strt.ofrmKey, "txtKey").Text = "00000-00000-00000-00000"
-                Assert.Equal({"Invalid Key Entered"}, Dialogs(AddressOf Part(Of Button)(Strt.ofrmKey, "Button1").PerformClick))
+                Part(Of TextBox)(Strt.ofrmKey, "txtKey").Text = key
+                Assert.Equal({message}, Dialogs(AddressOf Part(Of Button)(Strt.ofrmKey, "Button1").PerformClick))
                 Assert.True(Strt.ofrmRegister.Visible)
                 Assert.False(Strt.ofrmKey.Visible)
                 Assert.False(Strt.ofrmMain.Visible)
