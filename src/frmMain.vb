@@ -174,9 +174,9 @@ Public Class frmMain
                             rowcolor = ""
                         End If
                         If listTask.GetItemChecked(inc) = "True" Then
-                            writer.WriteLine("<tr " & rowcolor & "><td>Completed</td><td><Strike>" & listTask.Items.Item(inc) & "</Strike></td></tr>")
+                            writer.WriteLine("<tr " & rowcolor & "><td>Completed</td><td><Strike>" & System.Net.WebUtility.HtmlEncode(listTask.Items.Item(inc)) & "</Strike></td></tr>")
                         Else
-                            writer.WriteLine("<tr " & rowcolor & "><td>&nbsp;</td><td>" & listTask.Items.Item(inc) & "</td></tr>")
+                            writer.WriteLine("<tr " & rowcolor & "><td>&nbsp;</td><td>" & System.Net.WebUtility.HtmlEncode(listTask.Items.Item(inc)) & "</td></tr>")
                         End If
                         If inc = listTask.Items.Count - 1 Then
                             writer.WriteLine("</table>")
@@ -193,7 +193,7 @@ Public Class frmMain
                         Else
                             compcolor = "Incomplete"
                         End If
-                        writer.WriteLine("<Task_Desc>" & listTask.Items.Item(inc) & "</Task_Desc>")
+                        writer.WriteLine("<Task_Desc>" & System.Security.SecurityElement.Escape(listTask.Items.Item(inc)) & "</Task_Desc>")
                         writer.WriteLine("<Task_Status>" & compcolor & "</Task_Status>")
                         writer.WriteLine("</Task-" & inc & ">")
                         If inc = listTask.Items.Count - 1 Then writer.WriteLine("</TaskList_Basic>")

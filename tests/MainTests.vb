@@ -109,6 +109,19 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub ExportAsXmlKeepsATasksMarkupCharactersAsText()
+        Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xml")
+        Run(Sub()
+                ContinueToMain()
+                Tasks().Items.Add("Milk & <eggs>")
+                Dialogs(Sub() Toolbar("btnExport"), SavedAs(file, 3))
+            End Sub)
+        Dim written = IO.File.ReadAllText(file)
+        IO.File.Delete(file)
+        Assert.Equal("Milk & <eggs>", Xml.Linq.XDocument.Parse(written).Root.Element("Task-3").Element("Task_Desc").Value)
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesNothingWhenCancelledOrEmptyAndCountsOneTask()
         Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
         Run(Sub()
