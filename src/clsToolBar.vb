@@ -180,11 +180,14 @@ Public Class clsToolBar
     Private Sub picSizer_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picSizer.Paint
         ' The image is cloned so that MakeTransparent alters a copy rather than the grip's own
         ' image.
-        Dim btmImage As New Bitmap(CType(sender.Image.Clone, Image))
+        Dim Copy As Image = CType(sender.Image.Clone, Image)
+        Dim btmImage As New Bitmap(Copy)
         btmImage.MakeTransparent()
         e.Graphics.Clear(Me.BackColor)
         ' The grip image is stretched to the bar's full height.
         e.Graphics.DrawImage(btmImage, 0, 0, picSizer.Width, Me.Height)
+        btmImage.Dispose()
+        Copy.Dispose()
     End Sub
 
     Private Sub picSizer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles picSizer.MouseLeave
@@ -233,6 +236,7 @@ Public Class clsToolBar
     End Sub
 
     Protected Overrides Sub OnSizeChanged(ByVal e As System.EventArgs)
+        MyBase.OnSizeChanged(e)
         ' Defaults are applied once, on the first size change. The flag is cleared only after they
         ' have been applied.
         If FirstLoad Then
@@ -246,6 +250,7 @@ Public Class clsToolBar
     End Sub
 
     Protected Overrides Sub OnCreateControl()
+        MyBase.OnCreateControl()
         LoadButtons()
     End Sub
 

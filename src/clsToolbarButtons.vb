@@ -142,7 +142,9 @@ Public Class clsToolbarButtons
         If ImageState <> ImageDrawState.Empty And Sender.Image IsNot Nothing Then
             If AsShadow Then
                 ' The image is cloned so that recolouring never alters the button's own Image.
-                I = MakeShadow(DirectCast(Sender.Image.Clone, Image), CType(HostControl, clsToolBar).ImageShadowColor)
+                Dim Copy As Image = DirectCast(Sender.Image.Clone, Image)
+                I = MakeShadow(Copy, CType(HostControl, clsToolBar).ImageShadowColor)
+                Copy.Dispose()
             Else
                 I = Sender.Image.Clone
             End If
@@ -151,6 +153,8 @@ Public Class clsToolbarButtons
             ' solid background colour to show through.
             BMP.MakeTransparent()
             G.DrawImage(BMP, destinationImg)
+            BMP.Dispose()
+            I.Dispose()
         Else
             'If there is no image a rectangle is drawn 
             G.DrawRectangle(myPen, destinationImg)
@@ -175,7 +179,7 @@ Public Class clsToolbarButtons
                 c2 = outPutImage.GetPixel(x, y)  ' Get the color at x,y coordinates
                 ' Only fully transparent pixels are kept. Every other pixel, including partly
                 ' transparent ones, becomes C, giving a solid silhouette.
-                If c2.Equals(Color.FromArgb(0, 0, 0, 0)) = False Then ' make sure it has a color 
+                If c2.A <> 0 Then ' make sure it has a color 
                     outPutImage.SetPixel(x, y, C)
                 End If
             Next
@@ -232,6 +236,9 @@ Public Class clsToolbarButtons
 
         ' Redraw the button 
         DrawImage(sender, G, ImageDrawState.Up)
+        G.Dispose()
+        BrushShading.Dispose()
+        PenRect.Dispose()
     End Sub
 
     Private Sub SetButtonDimensions(ByVal Sender As ToolBarButton)
@@ -373,10 +380,10 @@ Public Class clsToolbarButtons
         Button.BackColor = clsHostControl.BackColor
         ' Remove the Button if it is already in the List! (i.e some else added it before we added it to the usercontrol)
 
-        For Each Button In Me.List
+        For Each Listed As ToolBarButton In New System.Collections.ArrayList(Me.List)
             ' Remove any button which existed before the controls Addbutton method was reached
-            If Button.tag <> "Button" Then
-                List.Remove(Button)
+            If Listed.Tag <> "Button" Then
+                List.Remove(Listed)
             End If
 
         Next
@@ -420,6 +427,9 @@ Public Class clsToolbarButtons
         ' Press the button down
         ' Draw the Image 
         DrawImage(sender, G, ImageDrawState.Down)
+        G.Dispose()
+        PenRect.Dispose()
+        BrushShading.Dispose()
     End Sub
 
     Enum ImageDrawState

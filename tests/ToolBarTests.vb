@@ -35,6 +35,21 @@ Public Class ToolBarTests
                 Assert.Equal({7, 50, 93, 98, 141, 146, 189, 232}, buttons.Select(Function(b) b.Left))
                 Assert.Equal({43, 43, 5, 43, 5, 43, 43, 43}, buttons.Select(Function(b) b.Width))
                 Assert.All(buttons, Sub(b) Assert.Equal(Bar().Height, b.Height))
+                ' A resize of the bar raises its Resize, and the buttons, anchored on all sides, follow its height.
+                Dim resized = 0
+                AddHandler Bar().Resize, Sub() resized += 1
+                Bar().Height += 10
+                Assert.Equal(1, resized)
+                Assert.All(buttons, Sub(b) Assert.Equal(Bar().Height, b.Height))
+                ' A button put in through the list interface is sized and placed like the rest.
+                Dim inserted As New clsToolbarButtons.ToolBarButton
+                CType(Bar().Buttons, System.Collections.IList).Insert(1, inserted)
+                Assert.Equal({43, 93}, {inserted.Width, Bar().Buttons(2).Left})
+                ' A listed button that has lost its tag leaves the list when the next one is added.
+                Bar().Buttons(3).Tag = Nothing
+                Bar().Buttons.Add(New clsToolbarButtons.ToolBarButton)
+                Assert.Equal(9, Bar().Buttons.Count)
+                Assert.DoesNotContain(Part(Of Control)(Strt.ofrmMain, "ToolBarButton1"), Bar().Buttons.Cast(Of Control)())
             End Sub)
     End Sub
 
