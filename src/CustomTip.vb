@@ -16,10 +16,10 @@ Public Class CustomTip
         TTS_BALLOON = &H40
         WS_BORDER = &H800000
         TTS_NOPREFIX = &H2
-        TTM_SETTITLE = 105
-        TTM_UPDATETIPTEXT = 103
-        TTM_SETTIPBKCOLOR = 104
-        TTM_SETTIPTEXTCOLOR = 104
+        TTM_SETTITLE = &H420
+        TTM_UPDATETIPTEXT = &H40C
+        TTM_SETTIPBKCOLOR = &H413
+        TTM_SETTIPTEXTCOLOR = &H414
 
     End Enum
 
@@ -40,8 +40,8 @@ Public Class CustomTip
         Dim nwin As NativeWindow = DirectCast(GetType(ToolTip).GetField("window", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).GetValue(tip), NativeWindow)
 
         'Get Window Style Ballon,no-prefix and border
-        style = Win32.GetWindowLong(nwin.Handle, Win32.GWL_STYLE)
-        style = style Xor ToolTipStyle.WS_BORDER
+        style = style Or Win32.GetWindowLong(nwin.Handle, Win32.GWL_STYLE)
+        style = style Or ToolTipStyle.WS_BORDER
         ' Balloon and no-prefix bits are added with Or, so setting them again leaves the style
         ' unchanged.
         style = style Or ToolTipStyle.TTS_BALLOON Or ToolTipStyle.TTS_NOPREFIX
@@ -111,7 +111,7 @@ Public Class Win32
 
     ' The SendMessage function sends a message to a window or windows. It calls the window procedure for 
     ' the specified window and does not return until the window procedure has processed the message. 
-    Public Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As String) As Integer
+    Public Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As String) As Integer
 
     ' Post your message only if this call is to increment an (overloaded SendMessage)
     Public Declare Function SetToolColors Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
