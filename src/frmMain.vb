@@ -205,8 +205,8 @@ Public Class frmMain
             If inc > 1 Then
                 s = " Tasks!"
             End If
-            MsgBox("Sucessfully Exported " & inc & s)
             writer.Close()
+            MsgBox("Sucessfully Exported " & inc & s)
         End If
     End Sub
     Public Sub Save_Settings()

@@ -95,12 +95,17 @@ Public Class MainTests
     <InlineData(3, "xml", 15, "<TaskList_Basic>", "<Task_Desc>Welcome to Task List Basic</Task_Desc>", "<Task_Status>Complete</Task_Status>", "</TaskList_Basic>")>
     Public Sub ExportWritesTheChosenTypeAndCountsTheTasks(ByVal type As Integer, ByVal extension As String, ByVal lines As Integer, ByVal header As String, ByVal task As String, ByVal completed As String, ByVal footer As String)
         Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & "." & extension)
+        Dim written As String() = Nothing
+        ' The file is read while the success message shows: it is whole by then.
+        Dim readThenOK As Action(Of Form) = Sub(box)
+                                                written = IO.File.ReadAllLines(file)
+                                                Press(box, "OK")
+                                            End Sub
         Run(Sub()
                 ContinueToMain()
                 Tasks().SetItemChecked(1, True)
-                Assert.Equal({"Save As", "Sucessfully Exported 3 Tasks!"}, Dialogs(Sub() Toolbar("btnExport"), SavedAs(file, type)))
+                Assert.Equal({"Save As", "Sucessfully Exported 3 Tasks!"}, Dialogs(Sub() Toolbar("btnExport"), SavedAs(file, type), readThenOK))
             End Sub)
-        Dim written = IO.File.ReadAllLines(file)
         IO.File.Delete(file)
         Assert.Equal(lines, written.Length)
         Assert.Equal({header, footer}, {written.First(), written.Last()})
