@@ -65,8 +65,7 @@ Public Class CustomTip
     ''' <param name="tip">Native window of Tooltip</param>
     ''' <param name="Caption">Caption</param>
     Private Sub SetToolTipCaption(ByVal tip As NativeWindow, ByVal Caption As String)
-        ' A wParam of 1 is the same value as TTI_INFO in the enum above.
-        Win32.SendMessage(tip.Handle, ToolTipStyle.TTM_SETTITLE, CType(1, Integer), Caption)
+        Win32.SendMessage(tip.Handle, ToolTipStyle.TTM_SETTITLE, ToolTipIcon.TTI_INFO, Caption)
     End Sub
 
     ''' <summary>
@@ -77,7 +76,7 @@ Public Class CustomTip
     Private Sub SetToolTipBackColor(ByVal tip As NativeWindow, ByVal c As Color)
         ' Alpha is dropped before conversion, because ToWin32 yields a 0x00BBGGRR value. For
         ' example, GhostWhite (248,248,255) becomes &HFFF8F8.
-        Dim col As Integer = ColorTranslator.ToWin32(Color.FromArgb(Convert.ToInt32(c.R), Convert.ToInt32(c.G), Convert.ToInt32(c.B)))
+        Dim col As Integer = ColorTranslator.ToWin32(Color.FromArgb(c.R, c.G, c.B))
         Win32.SetToolColors(tip.Handle, ToolTipStyle.TTM_SETTIPBKCOLOR, col, 0)
     End Sub
 
@@ -87,7 +86,7 @@ Public Class CustomTip
     ''' <param name="tip">Native window of Tooltip</param>
     ''' <param name="c">ColorCode</param>
     Private Sub SetToolTipForeColor(ByVal tip As NativeWindow, ByVal c As Color)
-        Dim col As Integer = ColorTranslator.ToWin32(Color.FromArgb(Convert.ToInt32(c.R), Convert.ToInt32(c.G), Convert.ToInt32(c.B)))
+        Dim col As Integer = ColorTranslator.ToWin32(Color.FromArgb(c.R, c.G, c.B))
         Win32.SetToolColors(tip.Handle, ToolTipStyle.TTM_SETTIPTEXTCOLOR, col, 0)
     End Sub
 
