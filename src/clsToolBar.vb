@@ -128,7 +128,7 @@ Public Class clsToolBar
     Private Sub SetDefualtProperties()
         clsButtons.HostControl = Me
         Me.BackColor = Color.LightGray
-        Me.Height = 25
+        Me.Height = TOOLBAR_HEIGHT
         Me.Width = 100
         clsSeparatorColor = Color.DarkGray
         ' This alpha of 50 matches the default opacity below, and the two must stay in step.

@@ -125,7 +125,7 @@ Public Class clsToolbarButtons
         Select Case ImageState
             Case ImageDrawState.Up
                 'Move the Image Up 2 if the button is up
-                destinationImg = New Rectangle(ImageCenterX - 2, ImageCenterY - 2, ImageWidth, ImageHeight)
+                destinationImg = New Rectangle(ImageCenterX - BUTTON_MOVEMENT, ImageCenterY - BUTTON_MOVEMENT, ImageWidth, ImageHeight)
             Case ImageDrawState.Down
                 'If the 'mouse up' has occured,move it back to the original position
                 destinationImg = New Rectangle(ImageCenterX, ImageCenterY, ImageWidth, ImageHeight)
@@ -278,9 +278,9 @@ Public Class clsToolbarButtons
                 If List.Item(x - 1).ButtonType() = ButtonTypes.Seperator Then
                     ' The Height of a button is Overwritten 
                     ' By the resize event of the host
-                    List.Item(x).left = List.Item(x - 1).left + SeparatorWidth + 0
+                    List.Item(x).left = List.Item(x - 1).left + SeparatorWidth + BUTTONBORDER_BUFFER
                 Else
-                    List.Item(x).left = (List.Item(x - 1).left + List.Item(x - 1).width) + 0
+                    List.Item(x).left = (List.Item(x - 1).left + List.Item(x - 1).width) + BUTTONBORDER_BUFFER
                 End If
             Else
                 List.Item(x).left = FIRST_BUTTON_LEFT
