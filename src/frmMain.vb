@@ -32,7 +32,7 @@ Public Class frmMain
     End Sub
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim fnum, count As Integer
-        Dim taskf, taskc As String
+        Dim firstrun, taskchecked As String
         'Setup ToolTips
         ToolTip1.SetToolTip(btnAddTask, "Click Here to add a new task")
         ToolTip1.SetToolTip(btnDeleteTask, "Click Here to Delete the Selected Task")
@@ -42,10 +42,10 @@ Public Class frmMain
         ToolTip1.SetToolTip(btnExit, "Click Here to Exit")
         tp.CustomBalloon(ToolTip1, 0)
         AddHandler clstlbMain.Buttons.ButtonClick, New clsToolbarButtons.ButtonClickEventHandler(AddressOf HandleToolBarButtonClick)
-        taskf = GetSetting("Task List-Basic", "Registration", "First Run", "")
+        firstrun = GetSetting("Task List-Basic", "Registration", "First Run", "")
         ' Any stored value other than "False", including a missing setting, counts as a first run.
         ' That run seeds three welcome tasks and a count of 3.
-        If taskf <> "False" Then
+        If firstrun <> "False" Then
             SaveSetting("Task List-Basic", "Registration", "First Run", "False")
             SaveSetting("Task List-Basic", "Settings", "Tasks", 3)
             SaveSetting("Task List-Basic", "Task-List", 0, "Welcome to Task List Basic")
@@ -59,8 +59,8 @@ Public Class frmMain
         For fnum = 0 To count - 1
             listTask.Items.Add(GetSetting("Task List-Basic", "Task-List", fnum, ""))
             ' A Boolean saved by SaveSetting is read back as the string "True" or "False".
-            taskc = GetSetting("Task List-Basic", "Task-List-Checked", fnum, "")
-            If taskc = "True" Then
+            taskchecked = GetSetting("Task List-Basic", "Task-List-Checked", fnum, "")
+            If taskchecked = "True" Then
                 listTask.SetItemChecked(fnum, True)
             End If
         Next
@@ -127,7 +127,7 @@ Public Class frmMain
             writer = New System.IO.StreamWriter(SaveFileDialog1.FileName)
             inc = 0
             Dim rowcolor As String = ""
-            Dim compcolor As String = ""
+            Dim taskstatus As String = ""
             Dim s As String = ""
             ' The header is written on the first row and the footer on the last. An empty list has
             ' already returned, so both are always written together.
@@ -189,12 +189,12 @@ Public Class frmMain
                         ' Element names carry the index, so the first task is wrapped in Task-0.
                         writer.WriteLine("<Task-" & inc & ">")
                         If listTask.GetItemChecked(inc) = "True" Then
-                            compcolor = "Complete"
+                            taskstatus = "Complete"
                         Else
-                            compcolor = "Incomplete"
+                            taskstatus = "Incomplete"
                         End If
                         writer.WriteLine("<Task_Desc>" & System.Security.SecurityElement.Escape(listTask.Items.Item(inc)) & "</Task_Desc>")
-                        writer.WriteLine("<Task_Status>" & compcolor & "</Task_Status>")
+                        writer.WriteLine("<Task_Status>" & taskstatus & "</Task_Status>")
                         writer.WriteLine("</Task-" & inc & ">")
                         If inc = listTask.Items.Count - 1 Then writer.WriteLine("</TaskList_Basic>")
                 End Select
