@@ -271,12 +271,11 @@ Public Class frmMain
     End Sub
     Private Sub Visit_Website()
         Dim info As System.Diagnostics.ProcessStartInfo
-        Dim proc As System.Diagnostics.Process
         info = New System.Diagnostics.ProcessStartInfo
         info.UseShellExecute = True
         ' UseShellExecute opens the address in the user's default browser.
         info.FileName = "http://www.pelrerex.com/buyitnow.php"
-        proc = System.Diagnostics.Process.Start(info)
+        System.Diagnostics.Process.Start(info)
     End Sub
     Private Sub Exit_App()
         Save_Settings()
